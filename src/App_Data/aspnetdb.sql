@@ -1,0 +1,21 @@
+CREATE TABLE Users (
+    pId Guid PRIMARY KEY,
+    Username VarChar(255),
+    ApplicationName VarChar(255),
+    Email VarChar(128),
+    Comment VarChar(255),
+    Password VarChar(128),
+    PasswordQuestion VarChar(255),
+    PasswordAnswer VarChar(255),
+    IsApproved Boolean,
+    LastActivityDate DateTime,
+    LastLoginDate DateTime,
+    LastPasswordChangedDate DateTime,
+    CreationDate DateTime,
+    IsLockedOut Boolean,
+    LastLockedOutDate DateTime,
+    FailedPasswordAttemptCount Integer,
+    FailedPasswordAttemptWindowStart DateTime,
+    FailedPasswordAnswerAttemptCount Integer,
+    FailedPasswordAnswerAttemptWindowStart DateTime
+);
